@@ -1,0 +1,291 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ClickCounterForm
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ClickCounterForm))
+        Me.StaStr1 = New System.Windows.Forms.StatusStrip()
+        Me.StatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.PnlTop1 = New System.Windows.Forms.Panel()
+        Me.ClickPicture = New System.Windows.Forms.PictureBox()
+        Me.BtnClo1 = New System.Windows.Forms.Button()
+        Me.Counter1Panel = New System.Windows.Forms.Panel()
+        Me.BtnRst1 = New System.Windows.Forms.Button()
+        Me.BtnMns1 = New System.Windows.Forms.Button()
+        Me.BtnPls1 = New System.Windows.Forms.Button()
+        Me.LblCnt1 = New System.Windows.Forms.Label()
+        Me.LblTtl1 = New System.Windows.Forms.Label()
+        Me.Counter2Panel = New System.Windows.Forms.Panel()
+        Me.BtnRst2 = New System.Windows.Forms.Button()
+        Me.BtnMns2 = New System.Windows.Forms.Button()
+        Me.BtnPls2 = New System.Windows.Forms.Button()
+        Me.LblCnt2 = New System.Windows.Forms.Label()
+        Me.LblTtl2 = New System.Windows.Forms.Label()
+        Me.StaStr1.SuspendLayout()
+        Me.PnlTop1.SuspendLayout()
+        CType(Me.ClickPicture, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Counter1Panel.SuspendLayout()
+        Me.Counter2Panel.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'StaStr1
+        '
+        Me.StaStr1.BackColor = System.Drawing.Color.Olive
+        Me.StaStr1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel})
+        Me.StaStr1.Location = New System.Drawing.Point(0, 260)
+        Me.StaStr1.Name = "StaStr1"
+        Me.StaStr1.Size = New System.Drawing.Size(552, 25)
+        Me.StaStr1.SizingGrip = False
+        Me.StaStr1.TabIndex = 2
+        '
+        'StatusLabel
+        '
+        Me.StatusLabel.Font = New System.Drawing.Font("メイリオ", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.StatusLabel.ForeColor = System.Drawing.Color.White
+        Me.StatusLabel.Name = "StatusLabel"
+        Me.StatusLabel.Size = New System.Drawing.Size(22, 20)
+        Me.StatusLabel.Text = "　"
+        '
+        'PnlTop1
+        '
+        Me.PnlTop1.Controls.Add(Me.ClickPicture)
+        Me.PnlTop1.Controls.Add(Me.BtnClo1)
+        Me.PnlTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PnlTop1.Location = New System.Drawing.Point(0, 0)
+        Me.PnlTop1.Name = "PnlTop1"
+        Me.PnlTop1.Size = New System.Drawing.Size(552, 56)
+        Me.PnlTop1.TabIndex = 46
+        '
+        'ClickPicture
+        '
+        Me.ClickPicture.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ClickPicture.Image = CType(resources.GetObject("PicClk1.Image"), System.Drawing.Image)
+        Me.ClickPicture.Location = New System.Drawing.Point(23, 11)
+        Me.ClickPicture.Name = "ClickPicture"
+        Me.ClickPicture.Size = New System.Drawing.Size(36, 36)
+        Me.ClickPicture.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.ClickPicture.TabIndex = 3
+        Me.ClickPicture.TabStop = False
+        '
+        'BtnClo1
+        '
+        Me.BtnClo1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BtnClo1.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtnClo1.Image = CType(resources.GetObject("BtnClo1.Image"), System.Drawing.Image)
+        Me.BtnClo1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnClo1.Location = New System.Drawing.Point(444, 8)
+        Me.BtnClo1.Name = "BtnClo1"
+        Me.BtnClo1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnClo1.Size = New System.Drawing.Size(96, 39)
+        Me.BtnClo1.TabIndex = 2
+        Me.BtnClo1.Text = "閉じる"
+        Me.BtnClo1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.BtnClo1.UseVisualStyleBackColor = True
+        '
+        'Counter1Panel
+        '
+        Me.Counter1Panel.Controls.Add(Me.BtnRst1)
+        Me.Counter1Panel.Controls.Add(Me.BtnMns1)
+        Me.Counter1Panel.Controls.Add(Me.BtnPls1)
+        Me.Counter1Panel.Controls.Add(Me.LblCnt1)
+        Me.Counter1Panel.Controls.Add(Me.LblTtl1)
+        Me.Counter1Panel.Location = New System.Drawing.Point(12, 62)
+        Me.Counter1Panel.Name = "Counter1Panel"
+        Me.Counter1Panel.Size = New System.Drawing.Size(255, 183)
+        Me.Counter1Panel.TabIndex = 47
+        '
+        'BtnRst1
+        '
+        Me.BtnRst1.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnRst1.Image = CType(resources.GetObject("BtnRst1.Image"), System.Drawing.Image)
+        Me.BtnRst1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnRst1.Location = New System.Drawing.Point(97, 130)
+        Me.BtnRst1.Name = "BtnRst1"
+        Me.BtnRst1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnRst1.Size = New System.Drawing.Size(133, 39)
+        Me.BtnRst1.TabIndex = 50
+        Me.BtnRst1.Text = "リセット"
+        Me.BtnRst1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.BtnRst1.UseVisualStyleBackColor = True
+        '
+        'BtnMns1
+        '
+        Me.BtnMns1.Font = New System.Drawing.Font("メイリオ", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnMns1.ForeColor = System.Drawing.Color.Red
+        Me.BtnMns1.Location = New System.Drawing.Point(176, 61)
+        Me.BtnMns1.Name = "BtnMns1"
+        Me.BtnMns1.Size = New System.Drawing.Size(54, 54)
+        Me.BtnMns1.TabIndex = 49
+        Me.BtnMns1.Text = "－"
+        Me.BtnMns1.UseVisualStyleBackColor = True
+        '
+        'BtnPls1
+        '
+        Me.BtnPls1.Font = New System.Drawing.Font("メイリオ", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnPls1.ForeColor = System.Drawing.Color.Blue
+        Me.BtnPls1.Location = New System.Drawing.Point(97, 61)
+        Me.BtnPls1.Name = "BtnPls1"
+        Me.BtnPls1.Size = New System.Drawing.Size(54, 54)
+        Me.BtnPls1.TabIndex = 48
+        Me.BtnPls1.Text = "＋"
+        Me.BtnPls1.UseVisualStyleBackColor = True
+        '
+        'LblCnt1
+        '
+        Me.LblCnt1.BackColor = System.Drawing.Color.Snow
+        Me.LblCnt1.Font = New System.Drawing.Font("メイリオ", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.LblCnt1.ForeColor = System.Drawing.Color.Black
+        Me.LblCnt1.Location = New System.Drawing.Point(147, 17)
+        Me.LblCnt1.Name = "LblCnt1"
+        Me.LblCnt1.Size = New System.Drawing.Size(93, 28)
+        Me.LblCnt1.TabIndex = 47
+        Me.LblCnt1.Text = "999999"
+        Me.LblCnt1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LblTtl1
+        '
+        Me.LblTtl1.BackColor = System.Drawing.Color.Chocolate
+        Me.LblTtl1.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.LblTtl1.ForeColor = System.Drawing.Color.White
+        Me.LblTtl1.Location = New System.Drawing.Point(16, 17)
+        Me.LblTtl1.Name = "LblTtl1"
+        Me.LblTtl1.Size = New System.Drawing.Size(135, 28)
+        Me.LblTtl1.TabIndex = 46
+        Me.LblTtl1.Text = "カウンター1"
+        Me.LblTtl1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Counter2Panel
+        '
+        Me.Counter2Panel.Controls.Add(Me.BtnRst2)
+        Me.Counter2Panel.Controls.Add(Me.BtnMns2)
+        Me.Counter2Panel.Controls.Add(Me.BtnPls2)
+        Me.Counter2Panel.Controls.Add(Me.LblCnt2)
+        Me.Counter2Panel.Controls.Add(Me.LblTtl2)
+        Me.Counter2Panel.Location = New System.Drawing.Point(284, 62)
+        Me.Counter2Panel.Name = "Counter2Panel"
+        Me.Counter2Panel.Size = New System.Drawing.Size(255, 183)
+        Me.Counter2Panel.TabIndex = 48
+        '
+        'BtnRst2
+        '
+        Me.BtnRst2.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnRst2.Image = CType(resources.GetObject("BtnRst2.Image"), System.Drawing.Image)
+        Me.BtnRst2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnRst2.Location = New System.Drawing.Point(97, 130)
+        Me.BtnRst2.Name = "BtnRst2"
+        Me.BtnRst2.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnRst2.Size = New System.Drawing.Size(133, 39)
+        Me.BtnRst2.TabIndex = 50
+        Me.BtnRst2.Text = "リセット"
+        Me.BtnRst2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.BtnRst2.UseVisualStyleBackColor = True
+        '
+        'BtnMns2
+        '
+        Me.BtnMns2.Font = New System.Drawing.Font("メイリオ", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnMns2.ForeColor = System.Drawing.Color.Red
+        Me.BtnMns2.Location = New System.Drawing.Point(176, 61)
+        Me.BtnMns2.Name = "BtnMns2"
+        Me.BtnMns2.Size = New System.Drawing.Size(54, 54)
+        Me.BtnMns2.TabIndex = 49
+        Me.BtnMns2.Text = "－"
+        Me.BtnMns2.UseVisualStyleBackColor = True
+        '
+        'BtnPls2
+        '
+        Me.BtnPls2.Font = New System.Drawing.Font("メイリオ", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtnPls2.ForeColor = System.Drawing.Color.Blue
+        Me.BtnPls2.Location = New System.Drawing.Point(97, 61)
+        Me.BtnPls2.Name = "BtnPls2"
+        Me.BtnPls2.Size = New System.Drawing.Size(54, 54)
+        Me.BtnPls2.TabIndex = 48
+        Me.BtnPls2.Text = "＋"
+        Me.BtnPls2.UseVisualStyleBackColor = True
+        '
+        'LblCnt2
+        '
+        Me.LblCnt2.BackColor = System.Drawing.Color.Snow
+        Me.LblCnt2.Font = New System.Drawing.Font("メイリオ", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.LblCnt2.ForeColor = System.Drawing.Color.Black
+        Me.LblCnt2.Location = New System.Drawing.Point(147, 17)
+        Me.LblCnt2.Name = "LblCnt2"
+        Me.LblCnt2.Size = New System.Drawing.Size(93, 28)
+        Me.LblCnt2.TabIndex = 47
+        Me.LblCnt2.Text = "999999"
+        Me.LblCnt2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LblTtl2
+        '
+        Me.LblTtl2.BackColor = System.Drawing.Color.Chocolate
+        Me.LblTtl2.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.LblTtl2.ForeColor = System.Drawing.Color.White
+        Me.LblTtl2.Location = New System.Drawing.Point(16, 17)
+        Me.LblTtl2.Name = "LblTtl2"
+        Me.LblTtl2.Size = New System.Drawing.Size(135, 28)
+        Me.LblTtl2.TabIndex = 46
+        Me.LblTtl2.Text = "カウンター2"
+        Me.LblTtl2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ClickCounterForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(552, 285)
+        Me.Controls.Add(Me.Counter2Panel)
+        Me.Controls.Add(Me.Counter1Panel)
+        Me.Controls.Add(Me.PnlTop1)
+        Me.Controls.Add(Me.StaStr1)
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "ClickCounterForm"
+        Me.StaStr1.ResumeLayout(False)
+        Me.StaStr1.PerformLayout()
+        Me.PnlTop1.ResumeLayout(False)
+        Me.PnlTop1.PerformLayout()
+        CType(Me.ClickPicture, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Counter1Panel.ResumeLayout(False)
+        Me.Counter2Panel.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents StaStr1 As StatusStrip
+    Friend WithEvents StatusLabel As ToolStripStatusLabel
+    Friend WithEvents PnlTop1 As Panel
+    Friend WithEvents ClickPicture As PictureBox
+    Friend WithEvents BtnClo1 As Button
+    Friend WithEvents Counter1Panel As Panel
+    Friend WithEvents BtnRst1 As Button
+    Friend WithEvents BtnMns1 As Button
+    Friend WithEvents BtnPls1 As Button
+    Friend WithEvents LblCnt1 As Label
+    Friend WithEvents LblTtl1 As Label
+    Friend WithEvents Counter2Panel As Panel
+    Friend WithEvents BtnRst2 As Button
+    Friend WithEvents BtnMns2 As Button
+    Friend WithEvents BtnPls2 As Button
+    Friend WithEvents LblCnt2 As Label
+    Friend WithEvents LblTtl2 As Label
+End Class
