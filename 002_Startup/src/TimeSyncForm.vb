@@ -113,9 +113,9 @@ aTme_Sme_Err:
         Me.Cursor = Cursors.WaitCursor
         Select Case nKndSvr
             Case 1
-                qSvr = "ntp.nict.jp"
+                qSvr = My.Settings.JapanTimeServer
             Case Else
-                qSvr = "time.windows.com"
+                qSvr = My.Settings.WindowsTimeServer
         End Select
 
         '-------------------------------------------------------------
