@@ -1,6 +1,6 @@
 'NTP サーバーのスタンドイン（ループバック 127.0.0.1 の UDP 123 番）
 '  時刻サーバーに届かない環境で、TimeSyncForm の 48 バイトの問い合わせに現在時刻の NTP 応答を返す。
-Module NtpServer
+Public Module NtpServer
     '起動
     Sub Main()
         Console.WriteLine("NTP スタンドイン: 127.0.0.1:123")
