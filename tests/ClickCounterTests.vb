@@ -65,11 +65,14 @@ Public Class ClickCounterTests
         End Using
     End Sub
 
-    <Fact>
-    Sub CloseButton_EndsTheDialog()
-        Using frm As New ClickCounterForm
+    '閉じる（両パート）
+    <Theory>
+    <InlineData(GetType(ClickCounterForm))>
+    <InlineData(GetType(Startup.TimeSyncForm))>
+    Sub CloseButton_EndsTheDialog(tFrm As Type)
+        Using frm As Form = CType(Activator.CreateInstance(tFrm), Form)
             Dim tmr As New Timer With {.Interval = 200}
-            AddHandler tmr.Tick, Sub() frm.BtnClo1.PerformClick()
+            AddHandler tmr.Tick, Sub() CType(frm.Controls.Find("BtnClo1", True)(0), Button).PerformClick()
             tmr.Start()
             Assert.Equal(DialogResult.Cancel, frm.ShowDialog())
             tmr.Dispose()
