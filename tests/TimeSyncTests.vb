@@ -36,18 +36,20 @@ Public Class TimeSyncTests
         End Using
     End Sub
 
-    'サーバーが無い時・起点タイムスタンプが合わない時はエラー番号と内容を表示し、画面は開いたまま
+    'サーバーが無い時・起点タイムスタンプが合わない時・5秒以内に応答が無い時はエラー番号と内容を表示し、画面は開いたまま
     <Theory>
-    <InlineData(False)>
-    <InlineData(True)>
-    Sub SyncError_ShowsNumberAndTextAndStaysOpen(bBadReply As Boolean)
+    <InlineData("refused")>
+    <InlineData("badstamp")>
+    <InlineData("late")>
+    Sub SyncError_ShowsNumberAndTextAndStaysOpen(qSvr As String)
         a_SetSvr("127.0.0.1", "127.0.0.1")
-        Using udp = If(bBadReply, New UdpClient(New IPEndPoint(IPAddress.Loopback, 123)), Nothing), frm = OpenForm(Of TimeSyncForm)()
-            If bBadReply Then
+        Using udp = If(qSvr = "refused", Nothing, New UdpClient(New IPEndPoint(IPAddress.Loopback, 123))), frm = OpenForm(Of TimeSyncForm)()
+            If qSvr <> "refused" Then
                 Task.Run(Sub()
                              Dim peer As New IPEndPoint(IPAddress.Any, 0)
                              Dim req = udp.Receive(peer)
-                             Dim res = Stubs.NtpServer.b_NtpRes(New Byte(47) {}, Date.UtcNow)
+                             Dim res = Stubs.NtpServer.b_NtpRes(If(qSvr = "late", req, New Byte(47) {}), Date.UtcNow)
+                             If qSvr = "late" Then Threading.Thread.Sleep(7000)
                              udp.Send(res, 48, peer)
                          End Sub)
             End If
@@ -56,7 +58,7 @@ Public Class TimeSyncTests
             Dim m = Regex.Match(got(1), "エラー内容\((-?\d+)\)： (.+)$")
             Assert.True(m.Success, got(1))
             Assert.NotEqual("0", m.Groups(1).Value)
-            If bBadReply Then Assert.Equal("サーバーからの応答が不正です。", m.Groups(2).Value)
+            If qSvr = "badstamp" Then Assert.Equal("サーバーからの応答が不正です。", m.Groups(2).Value)
             Assert.True(frm.Visible)
         End Using
     End Sub

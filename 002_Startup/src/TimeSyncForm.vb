@@ -123,11 +123,11 @@ aTme_Sme_Err:
         '-------------------------------------------------------------
 
         'UDPクラスの用意
+        Dim udp As System.Net.Sockets.UdpClient = Nothing
         Try
 
 #Disable Warning BC42353 ' 関数は、すべてのコード パスで値を返す必要があります。値を返さないコード パスがある場合、値は Nothing です。
 
-            Dim udp As System.Net.Sockets.UdpClient = Nothing
             Dim localEnd As New System.Net.IPEndPoint(System.Net.IPAddress.Any, 0)
             udp = New System.Net.Sockets.UdpClient(localEnd)
 
@@ -147,7 +147,8 @@ aTme_Sme_Err:
             udp.Connect(qSvr, 123)
             udp.Send(data, data.GetLength(0))
 
-            '返事を受信	(返信待ち)
+            '返事を受信	(返信待ち、5秒で打ち切り)
+            udp.Client.ReceiveTimeout = 5000
             data = udp.Receive(localEnd)
 
             If data Is Nothing OrElse data.Length < 48 Then
@@ -192,6 +193,8 @@ aTme_Sme_Err:
                 qRetErr = .Description
             End With
             GoTo bTme_Sme_Ext
+        Finally
+            If udp IsNot Nothing Then udp.Close()
         End Try
 
         bTme_Sme = True
