@@ -51,7 +51,7 @@ Public Class ClickCounterForm
     End Sub
     'バージョン
     Private Sub ClickPicture_Click(sender As Object, e As EventArgs) Handles ClickPicture.Click
-        Call FormHelper.a_HidVer("『マルチクリック番 4.0』", "4.0.0.00.a")
+        Call FormHelper.a_HidVer(z1AppNme, z1AppVer)
     End Sub
     'カウンター加減算
     Private Sub aClk_Cnt(nIdx As Integer, nNum As Integer)
@@ -102,7 +102,7 @@ Public Class ClickCounterForm
         '初期化
         StatusLabel.Text = z2FrmMsg
         BackColor = Color.FromArgb(232, 224, 192)
-        Text = "『マルチクリック番 4.0』－「" & z2FrmTtl & "」"
+        Text = z1AppNme & "－「" & z2FrmTtl & "」"
     End Sub
     'カウンターリセット
     Private Sub aClk_Rst(nIdx As Integer)

@@ -52,7 +52,7 @@ Public Class TimeSyncForm
         Me.BackColor = y_Clr
 
         'フォームのテキスト
-        Me.Text = "『マルチクリック番 4.0』－「" & z2FrmTtl & "」"
+        Me.Text = z1AppNme & "－「" & z2FrmTtl & "」"
 
     End Sub
 
