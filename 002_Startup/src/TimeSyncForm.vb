@@ -47,9 +47,7 @@ Public Class TimeSyncForm
         Me.StatusLabel.Text = z2FrmMsg
 
         'フォームの背景色
-        Dim y_Clr As System.Drawing.Color
-        y_Clr = System.Drawing.Color.FromArgb(232, 224, 192)
-        Me.BackColor = y_Clr
+        Me.BackColor = System.Drawing.Color.FromArgb(232, 224, 192)
 
         'フォームのテキスト
         Me.Text = z1AppNme & "－「" & z2FrmTtl & "」"
@@ -62,15 +60,13 @@ Public Class TimeSyncForm
     ''' <remarks></remarks>
     Private Sub aTme_Sme(ByVal nKndSvr As Integer)
 
-        Dim bSuccess As Boolean = True
-
         Dim nRetErr As Integer = 0
         Dim qRetErr As String = ""
         Dim bRet As Boolean = bTme_Sme(nKndSvr, nRetErr, qRetErr)
 
         '---------
         '-エラー-
-        If bRet <> bSuccess Then
+        If bRet = False Then
             GoTo aTme_Sme_Err
         End If
 
