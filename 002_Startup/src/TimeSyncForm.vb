@@ -6,7 +6,7 @@ Public Class TimeSyncForm
     '-
     Const z2FrmMsg As String = "　いずれかの時刻サーバーを選択してください。"
 
-    Private Sub tme1_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub TimeSyncForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
                                                             Handles MyBase.Load
 
         'フォームヘッダーなしの場合
@@ -19,7 +19,7 @@ Public Class TimeSyncForm
 
     End Sub
 
-    Private Sub tme1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub TimeSyncForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.BtnClo1.Focus()
         FormHelper.a_FrmCtr(Me, False)
         Cursor = Cursors.Default
@@ -29,7 +29,7 @@ Public Class TimeSyncForm
         Me.Close()
     End Sub
 
-    Private Sub BtnJpn1_Click(sender As Object, e As EventArgs) Handles JapanServerButton.Click
+    Private Sub JapanServerButton_Click(sender As Object, e As EventArgs) Handles JapanServerButton.Click
         Call aTme_Sme(1)
     End Sub
 
